@@ -25,8 +25,8 @@ Public Class HelpMenuTests
                             Stream.Write(Answer, 0, Answer.Length)
                         End Using
                     Loop
-                Catch ex As SocketException
-                    ' The site has stopped.
+                Catch ex As Exception
+                    ' The site has stopped: Mono throws SocketException or ObjectDisposedException.
                 End Try
             End Sub) With {.IsBackground = True}
         Serve.Start()

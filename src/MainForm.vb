@@ -30,7 +30,7 @@ Public Class MainForm
 
         Dim DeletedADObjects As DirectoryServices.SearchResultCollection = Nothing
         Try
-            ' TypeBox only holds boxed ObjectType values (see Form1_Load), so this cast matches
+            ' TypeBox only holds boxed ObjectType values (see MainForm_Load), so this cast matches
             ' the items added there. Other is never offered.
             Dim ObjectTypeToFind As ObjectType = DirectCast(TypeArg, ObjectType)
 
@@ -298,7 +298,7 @@ Public Class MainForm
 
     End Sub
 
-    Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         TypeBox.Items.Add(ObjectType.All)
         TypeBox.Items.Add(ObjectType.Contact)

@@ -1,5 +1,3 @@
-Imports System.DirectoryServices
-Imports System.Security.Cryptography.X509Certificates
 Friend Enum ObjectType
     All = 1
     User

@@ -39,11 +39,15 @@ Public Class FindTests
         Record("Box", "top person organizationalPerson user computer", "S-1-5-21-1-2-3-1106", "CN=Computers,DC=test") &
         Record("Ann", "top person organizationalPerson user", "S-1-5-21-1-2-3-1105", "OU=Sales,DC=test")
 
-    ' Makes Ldif the default domain and runs Find for Type; returns the messages it shows.
-    Private Shared Function Find(ByVal Main As MainForm, ByVal Ldif As String, ByVal Type As ObjectType) As List(Of String)
+    ' Makes Ldif, written to a temporary file, the default domain.
+    Private Shared Sub UseDomain(ByVal Ldif As String)
         Dim Path As String = IO.Path.GetTempFileName()
         IO.File.WriteAllText(Path, Ldif)
         Environment.SetEnvironmentVariable("DIRECTORY_LDIF", Path)
+    End Sub
+
+    ' Runs Find for Type; returns the messages it shows.
+    Private Shared Function Find(ByVal Main As MainForm, ByVal Type As ObjectType) As List(Of String)
         Main.TypeBox.SelectedItem = Type
         Return ClickFind(Main)
     End Function
@@ -63,7 +67,8 @@ Public Class FindTests
     Public Sub FindAllListsEveryDeletedObjectSortedByName()
         Using Main As New MainForm
             Main.Show()
-            Assert.Empty(Find(Main, Domain, ObjectType.All))
+            UseDomain(Domain)
+            Assert.Empty(Find(Main, ObjectType.All))
             Assert.Equal({"Ann", "Box", "Cat", "Dev", "Eng", "host"}, Column(Main, "NameCol"))
             Assert.Equal({"User", "Computer", "Contact", "Group", "OU", "Other (dnsNode)"}, Column(Main, "TypeCol"))
             Assert.Equal({"S-1-5-21-1-2-3-1105", "S-1-5-21-1-2-3-1106", "Attribute not found", "S-1-5-21-1-2-3-1107", "Attribute not found", "Attribute not found"}, Column(Main, "SidCol"))
@@ -80,8 +85,9 @@ Public Class FindTests
     Public Sub EachTypeFindsOnlyItsKind()
         Using Main As New MainForm
             Main.Show()
+            UseDomain(Domain)
             For Each Type As ObjectType In {ObjectType.User, ObjectType.Computer, ObjectType.Contact, ObjectType.Group, ObjectType.OU}
-                Find(Main, Domain, Type)
+                Find(Main, Type)
                 Assert.Equal({Type.ToString()}, Column(Main, "TypeCol"))
             Next
         End Using
@@ -91,7 +97,8 @@ Public Class FindTests
     Public Sub AnObjectWithoutWhenCreatedIsReportedAndStillListed()
         Using Main As New MainForm
             Main.Show()
-            Dim Messages As List(Of String) = Find(Main, Record("Ann", "top user", WhenCreated:=Nothing), ObjectType.All)
+            UseDomain(Record("Ann", "top user", WhenCreated:=Nothing))
+            Dim Messages As List(Of String) = Find(Main, ObjectType.All)
             Assert.StartsWith("Unable to retrieve whenCreated attribute for ""Ann"" due to the following error: ", Assert.Single(Messages))
             Assert.Equal({"Ann"}, Column(Main, "NameCol"))
         End Using
